@@ -1,0 +1,45 @@
+Imports System.IO
+Imports System.Text
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Private Sub TextToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TextToolStripMenuItem.Click
+        Me.Cursor = Cursors.WaitCursor
+        Label9.Visible = False
+
+
+        Dim PayamTxt As String = ""
+        Dim MasterSplit() As String = Split(OrgPayamRev, "$2$", -1)
+        ' The last piece after the final "$2$" is never read, so each record must end with "$2$".
+        For i = 0 To UBound(MasterSplit) - 1
+
+            Dim SlaveSplit() As String = Split(MasterSplit(i), "$1$", -1)
+            If SlaveSplit(0) = "ارسالي" Then
+                PayamTxt += "به "
+            Else
+                PayamTxt += "از "
+            End If
+            ' Each record needs at least seven "$1$"-separated fields; field 4 is not written.
+            PayamTxt += SlaveSplit(1) + " - " + SlaveSplit(2) + " - " + SlaveSplit(3) + " - " + SlaveSplit(5) + ":" + vbNewLine + SlaveSplit(6) + vbNewLine
+
+        Next
+
+        Dim TextFile As String = OrgFilePath + OrgFileName + ".txt"
+
+        Try
+            ' AppendAllText would add to an existing file, so the old one is deleted first.
+            If File.Exists(TextFile) = True Then
+                File.Delete(TextFile)
+            End If
+            File.AppendAllText(TextFile, PayamTxt, Encoding.UTF8)
+            Process.Start(TextFile)
+        Catch ex As Exception
+            Label9.Text = "خطا! [" + ex.Message + "]"
+            Label9.BackColor = Color.FromArgb(255, 255, 128)
+            Label9.Visible = True
+        End Try
+
+        Me.Cursor = Cursors.Default
+    End Sub
+End Class
