@@ -243,6 +243,10 @@ Partial Public Class Form1
         ContextMenuStrip1.Show(Button1, 198, -156)
     End Sub
 
+    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
+        ContextMenuStrip1.Close()
+    End Sub
+
     Private Sub WordToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WordToolStripMenuItem.Click
         Cursor = Cursors.WaitCursor
         Label9.Visible = False
