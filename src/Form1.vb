@@ -86,32 +86,30 @@ Partial Public Class Form1
                                         Dim strInd As String = " body="
                                         If Cotta(J).indexof(strInd) > 0 Then
                                             Dim Type As String = IIf(GetProp(Cotta(J), "type") = "1", "دريافتي", "ارسالي")
-                                            Dim Name As String = GetProp(Cotta(J), "contact_name")
-                                            Dim Phone As String = Replace(GetProp(Cotta(J), "address"), "+", "")
+                                            Dim Name As String = System.Net.WebUtility.HtmlDecode(GetProp(Cotta(J), "contact_name"))
+                                            Dim Phone As String = Replace(System.Net.WebUtility.HtmlDecode(GetProp(Cotta(J), "address")), "+", "")
                                             Dim MayDate As Date = New Date(1970, 1, 1, 0, 0, 0)
                                             ' The date attribute is milliseconds since 1970-01-01
                                             ' UTC, so "1000" gives 00:00:01. A missing date
                                             ' returns "", which fails conversion and is handled by
                                             ' the Catch below.
                                             MayDate = MayDate.AddMilliseconds(GetProp(Cotta(J), "date"))
-                                            Dim Tarikh As String = MayDate.ToString("H:mm - yyyy/MM/dd")
-                                            Dim Tarikhh As String = MayDate.ToString("dd/MM/yyyy - H:mm")
                                             Dim UserFormat As New System.Globalization.PersianCalendar
                                             ' The offset is picked from the Persian month of the
                                             ' UTC time: +4:30 in months 1–6 and +3:30 otherwise.
-                                            ' Tarikh and Tarikhh were formatted before this shift,
-                                            ' so they stay in UTC, while Sh, ShR and Sa use the
-                                            ' shifted time.
+                                            ' Every date and time column uses the shifted time.
                                             If UserFormat.GetMonth(MayDate) < 7 Then
                                                 MayDate = MayDate.Add(New TimeSpan(4, 30, 0))
                                             Else
                                                 MayDate = MayDate.Add(New TimeSpan(3, 30, 0))
                                             End If
+                                            Dim Tarikh As String = MayDate.ToString("H:mm - yyyy/MM/dd")
+                                            Dim Tarikhh As String = MayDate.ToString("dd/MM/yyyy - H:mm")
 
                                             Dim Sh As String = Hafteh(UserFormat.GetDayOfWeek(MayDate)) & " " & UserFormat.GetYear(MayDate) & "/" & UserFormat.GetMonth(MayDate) & "/" & UserFormat.GetDayOfMonth(MayDate)
                                             Dim ShR As String = Hafteh(UserFormat.GetDayOfWeek(MayDate)) & " " & UserFormat.GetDayOfMonth(MayDate) & "/" & UserFormat.GetMonth(MayDate) & "/" & UserFormat.GetYear(MayDate)
                                             Dim Sa As String = MayDate.ToString("H:mm")
-                                            Dim Pay As String = Reps(GetProp(Cotta(J), "body"))
+                                            Dim Pay As String = System.Net.WebUtility.HtmlDecode(Reps(GetProp(Cotta(J), "body")))
                                             ' Only the first pieces go to the grid as a preview.
                                             ' Every message still goes into the export strings
                                             ' below.
@@ -194,9 +192,8 @@ Partial Public Class Form1
     End Function
 
     Private Function HtmlText(ByVal value As String) As String
-        ' Decodes before encoding so entities already escaped in the XML attribute are not escaped
-        ' twice: "&amp;" becomes "&" and then "&amp;" again.
-        Return System.Net.WebUtility.HtmlEncode(System.Net.WebUtility.HtmlDecode(value))
+        ' The fields were decoded from the XML when dropped, so they are only encoded here.
+        Return System.Net.WebUtility.HtmlEncode(value)
     End Function
 
     Public Function Reps(ByVal str As String) As String
@@ -292,8 +289,8 @@ Partial Public Class Form1
             Dim MyArr2 As Array = Split(MyArr(J), "$1$")
             For K = 0 To UBound(MyArr2)
                 ' Replaces the Persian yeh and kaf code points with their Arabic forms. Each field
-                ' is quoted and followed by ";".
-                Cot += """" & Replace(Replace(MyArr2(K), "ی", "ي"), "ک", "ك") & """;"
+                ' is quoted, with its quotes doubled, and followed by ";".
+                Cot += """" & Replace(Replace(Replace(MyArr2(K), "ی", "ي"), "ک", "ك"), """", """""") & """;"
             Next
             Cot += vbCrLf
         Next

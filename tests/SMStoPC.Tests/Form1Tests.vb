@@ -9,11 +9,11 @@ Public Class Form1Tests
     Private ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
 
     ' Received in the 7th Persian month (+3:30) and sent in the 6th (+4:30), both shifted past
-    ' midnight.
+    ' midnight. Names, addresses and bodies hold XML entities, one of them escaping an entity's text.
     Private Const Backup As String = "<?xml version='1.0' encoding='UTF-8' standalone='yes' ?>" & vbLf &
         "<smses count=""2"">" & vbLf &
-        "  <sms protocol=""0"" address=""+989121234567"" date=""1600808400000"" type=""1"" body=""Salam&#10;khobi? &amp; &lt;3"" readable_date=""Sep 23, 2020"" contact_name=""Ali"" />" & vbLf &
-        "  <sms protocol=""0"" address=""09351112222"" date=""1600632000000"" type=""2"" body=""سلام کیه"" readable_date=""Sep 21, 2020"" contact_name=""رضا"" />" & vbLf &
+        "  <sms protocol=""0"" address=""M&amp;S"" date=""1600808400000"" type=""1"" body=""Salam&#10;&quot;khobi?&quot; &lt;3 &amp;lt;3"" readable_date=""Sep 23, 2020"" contact_name=""Ali &amp; Sara"" />" & vbLf &
+        "  <sms protocol=""0"" address=""+989351112222"" date=""1600632000000"" type=""2"" body=""سلام کیه"" readable_date=""Sep 21, 2020"" contact_name=""رضا"" />" & vbLf &
         "</smses>"
 
     Public Sub New()
@@ -59,8 +59,8 @@ Public Class Form1Tests
         Drop(Write(Backup))
         Dim grid As DataGridView = Ctl("DataGridView1")
         Dim cells = Function(row As Integer) grid.Rows(row).Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value).ToArray()
-        Assert.Equal({"دريافتي", "Ali", "989121234567", "چهارشنبه 1399/7/2", "21:00 - 2020/09/22", "0:30", "Salam" & vbCrLf & "khobi? &amp; &lt;3"}, cells(0))
-        Assert.Equal({"ارسالي", "رضا", "09351112222", "دوشنبه 1399/6/31", "20:00 - 2020/09/20", "0:30", "سلام کیه"}, cells(1))
+        Assert.Equal({"دريافتي", "Ali & Sara", "M&S", "چهارشنبه 1399/7/2", "0:30 - 2020/09/23", "0:30", "Salam" & vbCrLf & """khobi?"" <3 &lt;3"}, cells(0))
+        Assert.Equal({"ارسالي", "رضا", "989351112222", "دوشنبه 1399/6/31", "0:30 - 2020/09/21", "0:30", "سلام کیه"}, cells(1))
         Assert.Equal(2, grid.Rows.Count)
         Assert.Equal("تعداد پيامک" & ChrW(&H200C) & "ها: 2 عدد", Ctl("Label9").Text)
         Assert.True(Ctl("Button1").Enabled)
@@ -77,26 +77,26 @@ Public Class Form1Tests
     <Fact>
     Public Sub WordExportWritesDocBesideXml()
         Dim doc = Export("WordToolStripMenuItem", ".doc")
-        Assert.Contains("Salam<br>khobi? &amp; &lt;3</p>", doc)
+        Assert.Contains("Salam<br>&quot;khobi?&quot; &lt;3 &amp;lt;3</p>", doc)
         doc = System.Net.WebUtility.HtmlDecode(doc)
-        Assert.Contains("<p style=""color:red;"">در روز چهارشنبه 2/7/1399 ساعت 0:30 (22/09/2020 - 21:00) از طرف Ali (989121234567) دريافت شد:</p>", doc)
-        Assert.Contains("<p style=""color:green;"">در روز دوشنبه 31/6/1399 ساعت 0:30 (20/09/2020 - 20:00) براي رضا (09351112222) ارسال شد:</p>", doc)
+        Assert.Contains("<p style=""color:red;"">در روز چهارشنبه 2/7/1399 ساعت 0:30 (23/09/2020 - 0:30) از طرف Ali & Sara (M&S) دريافت شد:</p>", doc)
+        Assert.Contains("<p style=""color:green;"">در روز دوشنبه 31/6/1399 ساعت 0:30 (21/09/2020 - 0:30) براي رضا (989351112222) ارسال شد:</p>", doc)
     End Sub
 
     <Fact>
     Public Sub CsvExportQuotesFieldsAndUsesArabicYehAndKaf()
         Dim z = ChrW(&H200C)
         Assert.Equal("وضعيت;نام;شماره;تاريخ شمسي;تاريخ ميلادي;ساعت;متن پيامک;" & vbCrLf &
-            """دريافتي"";""Ali"";""" & z & "989121234567" & z & """;""چهارشنبه 1399/7/2"";""21:00 - 2020/09/22"";""0:30"";""Salam" & vbCrLf & "khobi? &amp; &lt;3"";" & vbCrLf &
-            """ارسالي"";""رضا"";""" & z & "09351112222" & z & """;""دوشنبه 1399/6/31"";""20:00 - 2020/09/20"";""0:30"";""سلام كيه"";" & vbCrLf,
+            """دريافتي"";""Ali & Sara"";""" & z & "M&S" & z & """;""چهارشنبه 1399/7/2"";""0:30 - 2020/09/23"";""0:30"";""Salam" & vbCrLf & """""khobi?"""" <3 &lt;3"";" & vbCrLf &
+            """ارسالي"";""رضا"";""" & z & "989351112222" & z & """;""دوشنبه 1399/6/31"";""0:30 - 2020/09/21"";""0:30"";""سلام كيه"";" & vbCrLf,
             Export("ExcelToolStripMenuItem", ".csv"))
     End Sub
 
     <Fact>
     Public Sub TextExportWritesFromAndToLines()
         Dim z = ChrW(&H200C)
-        Assert.Equal("از Ali - " & z & "989121234567" & z & " - چهارشنبه 1399/7/2 - 0:30:" & vbCrLf & "Salam" & vbCrLf & "khobi? &amp; &lt;3" & vbCrLf &
-            "به رضا - " & z & "09351112222" & z & " - دوشنبه 1399/6/31 - 0:30:" & vbCrLf & "سلام کیه" & vbCrLf,
+        Assert.Equal("از Ali & Sara - " & z & "M&S" & z & " - چهارشنبه 1399/7/2 - 0:30:" & vbCrLf & "Salam" & vbCrLf & """khobi?"" <3 &lt;3" & vbCrLf &
+            "به رضا - " & z & "989351112222" & z & " - دوشنبه 1399/6/31 - 0:30:" & vbCrLf & "سلام کیه" & vbCrLf,
             Export("TextToolStripMenuItem", ".txt"))
     End Sub
 
