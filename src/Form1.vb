@@ -56,81 +56,78 @@ Partial Public Class Form1
         For Each filename As String In Filenames
             Label9.Visible = False
             If filename.IndexOf("\") > 0 Then
-                Dim RR As String = Mid(filename, InStrRev(filename, "\") + 1)
-                If RR.IndexOf(".") > 0 Then
-                    Dim DD As String = Mid(RR, InStrRev(RR, ".") + 1)
-                    OrgFileName = Mid(RR, 1, InStrRev(RR, ".") - 1)
+                Dim NameAndExtension As String = Mid(filename, InStrRev(filename, "\") + 1)
+                If NameAndExtension.IndexOf(".") > 0 Then
+                    Dim Extension As String = Mid(NameAndExtension, InStrRev(NameAndExtension, ".") + 1)
+                    OrgFileName = Mid(NameAndExtension, 1, InStrRev(NameAndExtension, ".") - 1)
                     ' The folder keeps its trailing backslash and the name drops only the last
                     ' extension. C:\b\x.y.xml gives "C:\b\", "x.y" and "xml", which the exports
                     ' join back into a sibling file.
-                    Dim PP As String = Mid(filename, 1, InStrRev(filename, "\"))
-                    OrgFilePath = PP
-                    If LCase(DD) = "xml" Then
-                        Dim Cot = File.ReadAllText(filename, Encoding.UTF8)
+                    OrgFilePath = Mid(filename, 1, InStrRev(filename, "\"))
+                    If LCase(Extension) = "xml" Then
+                        Dim Content = File.ReadAllText(filename, Encoding.UTF8)
 
-                        Dim strTo = "<smses count="
-                        If Cot.IndexOf(strTo) > 0 Then
+                        Dim CountTag = "<smses count="
+                        If Content.IndexOf(CountTag) > 0 Then
                             ' Takes the text between the quotes of the count attribute. For
                             ' `<smses count="12">` at position 1, the start is 15 and the length
                             ' is 18-1-13-2 = 2, giving "12". Any extra attribute before ">" lands
-                            ' in Comp and makes IsNumeric fail.
-                            Dim Comp As String = Mid(Cot, InStr(Cot, strTo) + Len(strTo) + 1, InStr(InStr(Cot, strTo), Cot, ">") - InStr(Cot, strTo) - Len(strTo) - 2)
-                            If IsNumeric(Comp) Then
+                            ' in CountText and makes IsNumeric fail.
+                            Dim CountText As String = Mid(Content, InStr(Content, CountTag) + Len(CountTag) + 1, InStr(InStr(Content, CountTag), Content, ">") - InStr(Content, CountTag) - Len(CountTag) - 2)
+                            If IsNumeric(CountText) Then
                                 Try
-                                    Dim Count As Integer = Comp
-                                    Dim strT = "<sms "
+                                    Dim Count As Integer = CountText
                                     ' Piece 0 is the text before the first message. It has no "
                                     ' body=" and is skipped by the check below.
-                                    Dim Cotta As Array = Split(Cot, strT)
-                                    For J = 0 To UBound(Cotta)
-                                        Dim strInd As String = " body="
-                                        If Cotta(J).indexof(strInd) > 0 Then
-                                            Dim Type As String = IIf(GetProp(Cotta(J), "type") = "1", "دريافتي", "ارسالي")
-                                            Dim Name As String = System.Net.WebUtility.HtmlDecode(GetProp(Cotta(J), "contact_name"))
-                                            Dim Phone As String = Replace(System.Net.WebUtility.HtmlDecode(GetProp(Cotta(J), "address")), "+", "")
-                                            Dim MayDate As Date = New Date(1970, 1, 1, 0, 0, 0)
+                                    Dim Pieces As Array = Split(Content, "<sms ")
+                                    For J = 0 To UBound(Pieces)
+                                        If Pieces(J).IndexOf(" body=") > 0 Then
+                                            Dim Type As String = IIf(GetProp(Pieces(J), "type") = "1", "دريافتي", "ارسالي")
+                                            Dim Name As String = System.Net.WebUtility.HtmlDecode(GetProp(Pieces(J), "contact_name"))
+                                            Dim Phone As String = Replace(System.Net.WebUtility.HtmlDecode(GetProp(Pieces(J), "address")), "+", "")
+                                            Dim MessageDate As Date = New Date(1970, 1, 1, 0, 0, 0)
                                             ' The date attribute is milliseconds since 1970-01-01
                                             ' UTC, so "1000" gives 00:00:01. A missing date
                                             ' returns "", which fails conversion and is handled by
                                             ' the Catch below.
-                                            MayDate = MayDate.AddMilliseconds(GetProp(Cotta(J), "date"))
-                                            Dim UserFormat As New System.Globalization.PersianCalendar
+                                            MessageDate = MessageDate.AddMilliseconds(GetProp(Pieces(J), "date"))
+                                            Dim PersianCalendar As New System.Globalization.PersianCalendar
                                             ' The offset is picked from the Persian month of the
                                             ' UTC time: +4:30 in months 1–6 and +3:30 otherwise.
                                             ' Every date and time column uses the shifted time.
-                                            If UserFormat.GetMonth(MayDate) < 7 Then
-                                                MayDate = MayDate.Add(New TimeSpan(4, 30, 0))
+                                            If PersianCalendar.GetMonth(MessageDate) < 7 Then
+                                                MessageDate = MessageDate.Add(New TimeSpan(4, 30, 0))
                                             Else
-                                                MayDate = MayDate.Add(New TimeSpan(3, 30, 0))
+                                                MessageDate = MessageDate.Add(New TimeSpan(3, 30, 0))
                                             End If
-                                            Dim Tarikh As String = MayDate.ToString("H:mm - yyyy/MM/dd")
-                                            Dim Tarikhh As String = MayDate.ToString("dd/MM/yyyy - H:mm")
+                                            Dim GregorianDate As String = MessageDate.ToString("H:mm - yyyy/MM/dd")
+                                            Dim GregorianDateDayFirst As String = MessageDate.ToString("dd/MM/yyyy - H:mm")
 
-                                            Dim Sh As String = Hafteh(UserFormat.GetDayOfWeek(MayDate)) & " " & UserFormat.GetYear(MayDate) & "/" & UserFormat.GetMonth(MayDate) & "/" & UserFormat.GetDayOfMonth(MayDate)
-                                            Dim ShR As String = Hafteh(UserFormat.GetDayOfWeek(MayDate)) & " " & UserFormat.GetDayOfMonth(MayDate) & "/" & UserFormat.GetMonth(MayDate) & "/" & UserFormat.GetYear(MayDate)
-                                            Dim Sa As String = MayDate.ToString("H:mm")
-                                            Dim Pay As String = System.Net.WebUtility.HtmlDecode(Reps(GetProp(Cotta(J), "body")))
+                                            Dim PersianDate As String = PersianDayName(PersianCalendar.GetDayOfWeek(MessageDate)) & " " & PersianCalendar.GetYear(MessageDate) & "/" & PersianCalendar.GetMonth(MessageDate) & "/" & PersianCalendar.GetDayOfMonth(MessageDate)
+                                            Dim PersianDateDayFirst As String = PersianDayName(PersianCalendar.GetDayOfWeek(MessageDate)) & " " & PersianCalendar.GetDayOfMonth(MessageDate) & "/" & PersianCalendar.GetMonth(MessageDate) & "/" & PersianCalendar.GetYear(MessageDate)
+                                            Dim Time As String = MessageDate.ToString("H:mm")
+                                            Dim Body As String = System.Net.WebUtility.HtmlDecode(DecodeLineBreaks(GetProp(Pieces(J), "body")))
                                             ' Only the first pieces go to the grid as a preview.
                                             ' Every message still goes into the export strings
                                             ' below.
                                             If J < 21 Then
-                                                DataGridView1.Rows.Add(Type, Name, Phone, Sh, Tarikh, Sa, Pay)
+                                                DataGridView1.Rows.Add(Type, Name, Phone, PersianDate, GregorianDate, Time, Body)
                                             End If
 
                                             ' Fields are joined with "$1$" and each record ends
                                             ' with "$2$". The export handlers read the fields by
                                             ' index in this order: 0 type, 1 name, 2 phone, 3
                                             ' Persian date, 4 Gregorian date, 5 time, 6 body.
-                                            OrgPayamaks += Type & "$1$" & Name & "$1$" & Phone & "$1$" & ShR & "$1$" & Tarikhh & "$1$" & Sa & "$1$" & Pay & "$2$"
+                                            OrgPayamaks += Type & "$1$" & Name & "$1$" & Phone & "$1$" & PersianDateDayFirst & "$1$" & GregorianDateDayFirst & "$1$" & Time & "$1$" & Body & "$2$"
                                             ' Same record as OrgPayamaks but with year-first dates
                                             ' for the CSV. The phone is wrapped in U+200C so a
                                             ' spreadsheet does not parse it as a number.
-                                            OrgPayamRev += Type & "$1$" & Name & "$1$" & ChrW(&H200C) & Phone & ChrW(&H200C) & "$1$" & Sh & "$1$" & Tarikh & "$1$" & Sa & "$1$" & Pay & "$2$"
+                                            OrgPayamRev += Type & "$1$" & Name & "$1$" & ChrW(&H200C) & Phone & ChrW(&H200C) & "$1$" & PersianDate & "$1$" & GregorianDate & "$1$" & Time & "$1$" & Body & "$2$"
                                         End If
                                     Next
-                                    ' UBound(Cotta) counts "<sms " occurrences, not the count
+                                    ' UBound(Pieces) counts "<sms " occurrences, not the count
                                     ' attribute value.
-                                    Label9.Text = "تعداد پيامک" & ChrW(&H200C) & "ها: " & UBound(Cotta) & " عدد"
+                                    Label9.Text = "تعداد پيامک" & ChrW(&H200C) & "ها: " & UBound(Pieces) & " عدد"
                                     Label9.BackColor = Color.FromName("transparent")
                                     Label9.Visible = True
                                     Button1.Enabled = 1
@@ -177,15 +174,15 @@ Partial Public Class Form1
     End Sub
 
     Public Function GetProp(ByVal Str As String, ByVal Prop As String) As String
-        Dim StrT = " " & Prop & "="""
-        Dim StrT2 = " " & Prop & "='"
-        If Str.IndexOf(StrT) > 0 Then
+        Dim DoubleQuoted = " " & Prop & "="""
+        Dim SingleQuoted = " " & Prop & "='"
+        If Str.IndexOf(DoubleQuoted) > 0 Then
             ' Returns the text between `prop="` and the next quote, falling back to single quotes,
             ' or "" if absent. The leading space keeps " date=" from matching inside
             ' "readable_date=".
-            Return Mid(Str, InStr(Str, StrT) + Len(StrT), InStr(InStr(Str, StrT) + Len(StrT), Str, """") - InStr(Str, StrT) - Len(StrT))
-        ElseIf Str.IndexOf(StrT2) > 0 Then
-            Return Mid(Str, InStr(Str, StrT2) + Len(StrT2), InStr(InStr(Str, StrT2) + Len(StrT2), Str, "'") - InStr(Str, StrT2) - Len(StrT2))
+            Return Mid(Str, InStr(Str, DoubleQuoted) + Len(DoubleQuoted), InStr(InStr(Str, DoubleQuoted) + Len(DoubleQuoted), Str, """") - InStr(Str, DoubleQuoted) - Len(DoubleQuoted))
+        ElseIf Str.IndexOf(SingleQuoted) > 0 Then
+            Return Mid(Str, InStr(Str, SingleQuoted) + Len(SingleQuoted), InStr(InStr(Str, SingleQuoted) + Len(SingleQuoted), Str, "'") - InStr(Str, SingleQuoted) - Len(SingleQuoted))
         Else
             Return ""
         End If
@@ -196,16 +193,15 @@ Partial Public Class Form1
         Return System.Net.WebUtility.HtmlEncode(value)
     End Function
 
-    Public Function Reps(ByVal str As String) As String
+    Public Function DecodeLineBreaks(ByVal str As String) As String
         ' Only the &#10; entity becomes CRLF. The Word export later turns CRLF into <br>.
-        Dim strR = Replace(str, "&#10;", vbCrLf)
-        Return strR
+        Return Replace(str, "&#10;", vbCrLf)
     End Function
 
     ''' <summary>
     ''' Maps DayOfWeek numbers, with Sunday as 0, to Persian names. Out-of-range values give "".
     ''' </summary>
-    Public Function Hafteh(ByVal day As Integer) As String
+    Public Function PersianDayName(ByVal day As Integer) As String
         Select Case day
             Case 0
                 Return "يكشنبه"
