@@ -10,18 +10,18 @@ Partial Public Class Form1
 
 
         Dim PayamTxt As String = ""
-        Dim MasterSplit() As String = Split(OrgPayamRev, "$2$", -1)
+        Dim Records() As String = Split(OrgPayamRev, "$2$", -1)
         ' The last piece after the final "$2$" is never read, so each record must end with "$2$".
-        For i = 0 To UBound(MasterSplit) - 1
+        For i = 0 To UBound(Records) - 1
 
-            Dim SlaveSplit() As String = Split(MasterSplit(i), "$1$", -1)
-            If SlaveSplit(0) = "ارسالي" Then
+            Dim Fields() As String = Split(Records(i), "$1$", -1)
+            If Fields(0) = "ارسالي" Then
                 PayamTxt += "به "
             Else
                 PayamTxt += "از "
             End If
             ' Each record needs at least seven "$1$"-separated fields; field 4 is not written.
-            PayamTxt += SlaveSplit(1) + " - " + SlaveSplit(2) + " - " + SlaveSplit(3) + " - " + SlaveSplit(5) + ":" + vbNewLine + SlaveSplit(6) + vbNewLine
+            PayamTxt += Fields(1) + " - " + Fields(2) + " - " + Fields(3) + " - " + Fields(5) + ":" + vbNewLine + Fields(6) + vbNewLine
 
         Next
 

@@ -243,29 +243,29 @@ Partial Public Class Form1
     Private Sub WordToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WordToolStripMenuItem.Click
         Cursor = Cursors.WaitCursor
         Label9.Visible = False
-        Dim Cot = "<html dir=rtl><head><meta property=""og:locale"" content=""fa_IR""/><meta property=""og:url"" content=""http://garnevia.example/"" /><meta http-equiv=""Content-Type"" content=""text/html; charset=utf-8""><meta name=""viewport"" content=""width=device-width, initial-scale=1.0""></head><body style=""font-family:tahoma;font-size:9pt;direction:rtl;text-align:right""><p style=""text-align:center"">به نام خدا</p>"
-        Dim MyArr As Array = Split(OrgPayamaks, "$2$")
+        Dim Content = "<html dir=rtl><head><meta property=""og:locale"" content=""fa_IR""/><meta property=""og:url"" content=""http://garnevia.example/"" /><meta http-equiv=""Content-Type"" content=""text/html; charset=utf-8""><meta name=""viewport"" content=""width=device-width, initial-scale=1.0""></head><body style=""font-family:tahoma;font-size:9pt;direction:rtl;text-align:right""><p style=""text-align:center"">به نام خدا</p>"
+        Dim Records As Array = Split(OrgPayamaks, "$2$")
         ' Stops at UBound-1 because the trailing "$2$" leaves an empty last element. With no
         ' messages, Split yields one empty element and only the header is written.
-        For J = 0 To UBound(MyArr) - 1
-            Dim MyArr2 As Array = Split(MyArr(J), "$1$")
+        For J = 0 To UBound(Records) - 1
+            Dim Fields As Array = Split(Records(J), "$1$")
             ' Must match the literal assigned to Type when parsing. Anything else is shown as
             ' received.
-            If MyArr2(0) = "ارسالي" Then
-                Cot += "<p style=""color:green;"">در روز " & HtmlText(MyArr2(3)) & " ساعت " & HtmlText(MyArr2(5)) & " (" & HtmlText(MyArr2(4)) & ") براي " & HtmlText(MyArr2(1)) & " (" & HtmlText(MyArr2(2)) & ") ارسال شد:</p>"
+            If Fields(0) = "ارسالي" Then
+                Content += "<p style=""color:green;"">در روز " & HtmlText(Fields(3)) & " ساعت " & HtmlText(Fields(5)) & " (" & HtmlText(Fields(4)) & ") براي " & HtmlText(Fields(1)) & " (" & HtmlText(Fields(2)) & ") ارسال شد:</p>"
             Else
-                Cot += "<p style=""color:red;"">در روز " & HtmlText(MyArr2(3)) & " ساعت " & HtmlText(MyArr2(5)) & " (" & HtmlText(MyArr2(4)) & ") از طرف " & HtmlText(MyArr2(1)) & " (" & HtmlText(MyArr2(2)) & ") دريافت شد:</p>"
+                Content += "<p style=""color:red;"">در روز " & HtmlText(Fields(3)) & " ساعت " & HtmlText(Fields(5)) & " (" & HtmlText(Fields(4)) & ") از طرف " & HtmlText(Fields(1)) & " (" & HtmlText(Fields(2)) & ") دريافت شد:</p>"
             End If
-            Cot += "<p style=""border:2px black solid;padding:10px;font-size:10pt;"">" & Replace(HtmlText(MyArr2(6)), vbCrLf, "<br>") & "</p>"
+            Content += "<p style=""border:2px black solid;padding:10px;font-size:10pt;"">" & Replace(HtmlText(Fields(6)), vbCrLf, "<br>") & "</p>"
         Next
-        Cot += "</body></html>"
+        Content += "</body></html>"
         Dim FilePath As String = OrgFilePath & OrgFileName & ".doc"
         Try
             If File.Exists(FilePath) Then
                 ' Deletes any existing file first because AppendAllText would otherwise add to it.
                 File.Delete(FilePath)
             End If
-            File.AppendAllText(FilePath, Cot, Encoding.UTF8)
+            File.AppendAllText(FilePath, Content, Encoding.UTF8)
             System.Diagnostics.Process.Start(FilePath)
         Catch ex As Exception
             Label9.Text = "خطا! [" & ex.Message & "]"
@@ -278,24 +278,24 @@ Partial Public Class Form1
     Private Sub ExcelToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExcelToolStripMenuItem.Click
         Cursor = Cursors.WaitCursor
         Label9.Visible = False
-        Dim Cot = ""
-        Dim MyArr As Array = Split(OrgPayamRev, "$2$")
-        Cot += "وضعيت;نام;شماره;تاريخ شمسي;تاريخ ميلادي;ساعت;متن پيامک;" & vbCrLf
-        For J = 0 To UBound(MyArr) - 1
-            Dim MyArr2 As Array = Split(MyArr(J), "$1$")
-            For K = 0 To UBound(MyArr2)
+        Dim Content = ""
+        Dim Records As Array = Split(OrgPayamRev, "$2$")
+        Content += "وضعيت;نام;شماره;تاريخ شمسي;تاريخ ميلادي;ساعت;متن پيامک;" & vbCrLf
+        For J = 0 To UBound(Records) - 1
+            Dim Fields As Array = Split(Records(J), "$1$")
+            For K = 0 To UBound(Fields)
                 ' Replaces the Persian yeh and kaf code points with their Arabic forms. Each field
                 ' is quoted, with its quotes doubled, and followed by ";".
-                Cot += """" & Replace(Replace(Replace(MyArr2(K), "ی", "ي"), "ک", "ك"), """", """""") & """;"
+                Content += """" & Replace(Replace(Replace(Fields(K), "ی", "ي"), "ک", "ك"), """", """""") & """;"
             Next
-            Cot += vbCrLf
+            Content += vbCrLf
         Next
         Dim FilePath As String = OrgFilePath & OrgFileName & ".csv"
         Try
             If File.Exists(FilePath) Then
                 File.Delete(FilePath)
             End If
-            File.AppendAllText(FilePath, Cot, Encoding.UTF8)
+            File.AppendAllText(FilePath, Content, Encoding.UTF8)
             System.Diagnostics.Process.Start(FilePath)
         Catch ex As Exception
             Label9.Text = "خطا! [" & ex.Message & "]"
