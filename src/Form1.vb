@@ -79,7 +79,7 @@ Partial Public Class Form1
                                     Dim Count As Integer = CountText
                                     ' Piece 0 is the text before the first message. It has no "
                                     ' body=" and is skipped by the check below.
-                                    Dim Pieces As Array = Split(Content, "<sms ")
+                                    Dim Pieces As String() = Split(Content, "<sms ")
                                     For J = 0 To UBound(Pieces)
                                         If Pieces(J).IndexOf(" body=") > 0 Then
                                             Dim Type As String = IIf(GetProp(Pieces(J), "type") = "1", "دريافتي", "ارسالي")
@@ -244,11 +244,11 @@ Partial Public Class Form1
         Cursor = Cursors.WaitCursor
         Label9.Visible = False
         Dim Content = "<html dir=rtl><head><meta property=""og:locale"" content=""fa_IR""/><meta property=""og:url"" content=""http://garnevia.example/"" /><meta http-equiv=""Content-Type"" content=""text/html; charset=utf-8""><meta name=""viewport"" content=""width=device-width, initial-scale=1.0""></head><body style=""font-family:tahoma;font-size:9pt;direction:rtl;text-align:right""><p style=""text-align:center"">به نام خدا</p>"
-        Dim Records As Array = Split(OrgPayamaks, "$2$")
+        Dim Records As String() = Split(OrgPayamaks, "$2$")
         ' Stops at UBound-1 because the trailing "$2$" leaves an empty last element. With no
         ' messages, Split yields one empty element and only the header is written.
         For J = 0 To UBound(Records) - 1
-            Dim Fields As Array = Split(Records(J), "$1$")
+            Dim Fields As String() = Split(Records(J), "$1$")
             ' Must match the literal assigned to Type when parsing. Anything else is shown as
             ' received.
             If Fields(0) = "ارسالي" Then
@@ -279,10 +279,10 @@ Partial Public Class Form1
         Cursor = Cursors.WaitCursor
         Label9.Visible = False
         Dim Content = ""
-        Dim Records As Array = Split(OrgPayamRev, "$2$")
+        Dim Records As String() = Split(OrgPayamRev, "$2$")
         Content += "وضعيت;نام;شماره;تاريخ شمسي;تاريخ ميلادي;ساعت;متن پيامک;" & vbCrLf
         For J = 0 To UBound(Records) - 1
-            Dim Fields As Array = Split(Records(J), "$1$")
+            Dim Fields As String() = Split(Records(J), "$1$")
             For K = 0 To UBound(Fields)
                 ' Replaces the Persian yeh and kaf code points with their Arabic forms. Each field
                 ' is quoted, with its quotes doubled, and followed by ";".
