@@ -49,7 +49,7 @@ Partial Public Class Form1
         DataGridView1.Rows.Clear()
         OrgPayamaks = ""
         OrgPayamRev = ""
-        Button1.Enabled = 0
+        Button1.Enabled = False
         Cursor = Cursors.WaitCursor
 
         Dim Filenames As String() = e.Data.GetData(DataFormats.FileDrop)
@@ -130,7 +130,7 @@ Partial Public Class Form1
                                     Label9.Text = "تعداد پيامک" & ChrW(&H200C) & "ها: " & UBound(Pieces) & " عدد"
                                     Label9.BackColor = Color.FromName("transparent")
                                     Label9.Visible = True
-                                    Button1.Enabled = 1
+                                    Button1.Enabled = True
                                     Cursor = Cursors.Default
                                     ' Stops after the first file that parses, so later dropped
                                     ' files are ignored. The cursor is reset here because the
@@ -142,7 +142,7 @@ Partial Public Class Form1
                                     Label9.Visible = True
                                     ' Re-enables export so the records built before the failure
                                     ' can still be saved.
-                                    Button1.Enabled = 1
+                                    Button1.Enabled = True
                                 End Try
                             Else
                                 Label9.Text = "فرمت فايل نامعتبر است! [cnt int]"
